@@ -12,7 +12,7 @@ Public Class AeroForm
         ByVal character As Int32, _
         ByVal lpsText As IntPtr) As Int32
 
-    Private Declare Auto Function FindWindowEx Lib "user32" (ByVal hWnd1 As Int32, ByVal hWnd2 As Int32, ByVal lpsz1 As String, ByVal lpsz2 As String) As Int32
+    Private Declare Auto Function FindWindowEx Lib "user32" (ByVal hWnd1 As Int32, ByVal hWnd2 As Int32, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpsz1 As String, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpsz2 As String) As Int32
 
     ''' <summary>
     ''' Handles are looked up once, when the form is built, by class name through the chain taskbar,
@@ -212,7 +212,7 @@ Public Class AeroForm
     Public Sub DrawTextGlow(ByVal Graphics As System.Drawing.Graphics, ByVal text As String, ByVal fnt As System.Drawing.Font, ByVal bounds As System.Drawing.Rectangle, ByVal Clr As Color, ByVal flags As System.Windows.Forms.TextFormatFlags)
         Dim hFont As IntPtr = System.IntPtr.Zero
         Dim hOld As IntPtr = System.IntPtr.Zero
-        ' GetHdc locks the Graphics, so no drawing through it may happen until ReleaseHdc below.
+        ' GetHdc locks the Graphics, so no drawing through it may happen until ReleaseHdc in the Finally below.
         Dim dc As IntPtr = Graphics.GetHdc()
         Dim memdc As IntPtr = AeroAPIs.CreateCompatibleDC(dc)
         Dim bmi As New AeroAPIs.BITMAPINFO()
@@ -256,9 +256,10 @@ Public Class AeroForm
             AeroAPIs.DeleteDC(memdc)
             AeroAPIs.DeleteObject(hFont)
             AeroAPIs.DeleteObject(hbm)
-            Graphics.ReleaseHdc(dc)
         Catch ex As Exception
 
+        Finally
+            Graphics.ReleaseHdc(dc)
         End Try
     End Sub
     Private Labels() As Label = {}
@@ -798,6 +799,7 @@ Public Class AeroForm
         ''' </summary>
         Public Sub New()
             Dim CP As New System.Windows.Forms.CreateParams()
+            CP.Caption = ""
             Me.CreateHandle(CP)
         End Sub
         Public Event MessageArrived(ByVal sender As Object, ByVal e As System.EventArgs)
