@@ -86,13 +86,18 @@ static void save(void)
  * type _SWF_PostMessageAtom into a window message for the handle in l[0]; a top-level window's
  * handle is an X window one level below a child of the root, so each child of the root is sent
  * one event for each of its own children. */
+static int ignore_error(Display *dpy, XErrorEvent *error) { (void)dpy; (void)error; return 0; }
+
 static void broadcast(long msg)
 {
     Display *dpy = XOpenDisplay(NULL);
     Window root, parent, *tops, *kids;
     unsigned int ntops, nkids, i, j;
     XEvent ev;
+    int (*old_handler)(Display *, XErrorEvent *);
     if (!dpy) return;
+    /* A window may go away while the tree is walked; Xlib's own handler would end the process. */
+    old_handler = XSetErrorHandler(ignore_error);
     memset(&ev, 0, sizeof ev);
     ev.xclient.type = ClientMessage;
     ev.xclient.message_type = XInternAtom(dpy, "_SWF_PostMessageAtom", False);
@@ -110,6 +115,8 @@ static void broadcast(long msg)
         }
         if (tops) XFree(tops);
     }
+    XSync(dpy, False);
+    XSetErrorHandler(old_handler);
     XCloseDisplay(dpy);
 }
 
