@@ -60,7 +60,7 @@ Public Class TrayTests
 
     <Fact>
     Public Sub CloseEndsTheProgramAtOnce()
-        Dim Start As New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UltimateTaskbarController.Tests.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim Start As New ProcessStartInfo("mono", """" & GetType(CloseInChild).Assembly.Location & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Using Child = Process.Start(Start)
             Dim Output = Child.StandardOutput.ReadToEnd()
             Assert.True(Child.WaitForExit(60000))
