@@ -212,13 +212,18 @@ static const char *key_dir(const char *root, const char *key)
     return path;
 }
 
-#define DWM_KEY "software/microsoft/windows/dwm"
+/* The values file of HKCU\Software\Microsoft\Windows\DWM, its key created when absent. */
+static const char *dwm_values(void)
+{
+    static char path[4200];
+    snprintf(path, sizeof path, "%s/values.xml", key_dir("HKCU", "software/microsoft/windows/dwm"));
+    return path;
+}
+
 static void write_dwm(unsigned int color, int opaque_blend)
 {
-    char path[4200];
     FILE *f;
-    snprintf(path, sizeof path, "%s/values.xml", key_dir("HKCU", DWM_KEY));
-    if (!(f = fopen(path, "w"))) { perror(path); exit(1); }
+    if (!(f = fopen(dwm_values(), "w"))) { perror(dwm_values()); exit(1); }
     fprintf(f, "<values>\n<value name=\"ColorizationColor\"\ntype=\"int\">%d</value>\n"
                "<value name=\"ColorizationOpaqueBlend\"\ntype=\"int\">%d</value>\n</values>\n",
             (int)color, opaque_blend);
@@ -227,18 +232,16 @@ static void write_dwm(unsigned int color, int opaque_blend)
 
 static int read_opaque_blend(void)
 {
-    char path[4200], text[4096] = "";
+    char text[4096] = "";
     const char *at;
     FILE *f;
-    snprintf(path, sizeof path, "%s/values.xml", key_dir("HKCU", DWM_KEY));
-    if ((f = fopen(path, "r"))) { text[fread(text, 1, sizeof text - 1, f)] = 0; fclose(f); }
+    if ((f = fopen(dwm_values(), "r"))) { text[fread(text, 1, sizeof text - 1, f)] = 0; fclose(f); }
     at = strstr(text, "name=\"ColorizationOpaqueBlend\"");
     return at && (at = strchr(at, '>')) ? atoi(at + 1) : 0;
 }
 
 int main(int argc, char **argv)
 {
-    char path[4200];
     struct stat st;
     FILE *f;
     int c;
@@ -260,8 +263,7 @@ int main(int argc, char **argv)
         key_dir("HKCU", "software/microsoft/windows/currentversion/run");
         key_dir("HKCU", "software/microsoft/windows/currentversion/policies");
         key_dir("HKCR", "desktopbackground/shell");
-        snprintf(path, sizeof path, "%s/values.xml", key_dir("HKCU", DWM_KEY));
-        if (stat(path, &st) != 0) write_dwm(0xC40078D7, 0);
+        if (stat(dwm_values(), &st) != 0) write_dwm(0xC40078D7, 0);
     } else {
         fprintf(stderr, "usage: winhost [composition on|off | color AARRGGBB [glass|opaque] | setup]\n");
         return 2;
