@@ -212,6 +212,7 @@ Public Class AeroForm
     Public Sub DrawTextGlow(ByVal Graphics As System.Drawing.Graphics, ByVal text As String, ByVal fnt As System.Drawing.Font, ByVal bounds As System.Drawing.Rectangle, ByVal Clr As Color, ByVal flags As System.Windows.Forms.TextFormatFlags)
         Dim hFont As IntPtr = System.IntPtr.Zero
         Dim hOld As IntPtr = System.IntPtr.Zero
+        Dim hbm As IntPtr = System.IntPtr.Zero
         ' GetHdc locks the Graphics, so no drawing through it may happen until ReleaseHdc in the Finally below.
         Dim dc As IntPtr = Graphics.GetHdc()
         Dim memdc As IntPtr = AeroAPIs.CreateCompatibleDC(dc)
@@ -233,7 +234,7 @@ Public Class AeroForm
             bmi.bmiHeader.biHeight = -bounds.Height - 30
             bmi.bmiHeader.biPlanes = 1
             bmi.bmiHeader.biBitCount = 32
-            Dim hbm As IntPtr = AeroAPIs.CreateDIBSection(dc, bmi, 0, Nothing, System.IntPtr.Zero, 0)
+            hbm = AeroAPIs.CreateDIBSection(dc, bmi, 0, Nothing, System.IntPtr.Zero, 0)
             hOld = AeroAPIs.SelectObject(memdc, hbm)
             Dim hFontOld As IntPtr = AeroAPIs.SelectObject(memdc, hFont)
             Dim _options As New AeroAPIs.S_DTTOPTS
@@ -253,12 +254,14 @@ Public Class AeroForm
             ' because GDI objects still selected into a DC should not be deleted.
             AeroAPIs.SelectObject(memdc, hFontOld)
             AeroAPIs.SelectObject(memdc, hOld)
-            AeroAPIs.DeleteDC(memdc)
-            AeroAPIs.DeleteObject(hFont)
-            AeroAPIs.DeleteObject(hbm)
         Catch ex As Exception
 
         Finally
+            ' Deleted even when a step above fails; the DC goes first, which lets go of whatever is
+            ' still selected into it.
+            AeroAPIs.DeleteDC(memdc)
+            AeroAPIs.DeleteObject(hFont)
+            AeroAPIs.DeleteObject(hbm)
             Graphics.ReleaseHdc(dc)
         End Try
     End Sub

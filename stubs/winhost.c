@@ -1,6 +1,7 @@
 /* Stand-in for the Windows desktop that the program drives: the taskbar windows of user32
  * (FindWindowEx, ShowWindow), desktop composition of dwmapi (DwmIsCompositionEnabled,
- * DwmEnableComposition, DwmExtendFrameIntoClientArea) and gdi32's CreateCompatibleDC.
+ * DwmEnableComposition, DwmExtendFrameIntoClientArea) and gdi32's CreateCompatibleDC, DeleteDC and
+ * DeleteObject.
  * Built as libwinhost.so, which Mono loads for user32, dwmapi.dll and gdi32.dll through the
  * dllmap lines that stubs/env.sh writes, and, with WINHOST_COMMAND, as stubs/winhost, the
  * desktop's own controls (see main below).
@@ -182,11 +183,34 @@ int DwmExtendFrameIntoClientArea(void *hwnd, const MARGINS *m)
     return 0;
 }
 
+/* A process holds a bounded number of DCs, here MAX_DCS: CreateCompatibleDC gives NULL while
+ * that many are live, until DeleteDC lets one go. */
+#define MAX_DCS 64
+static long live_dc[MAX_DCS];
+
 void *CreateCompatibleDC(void *hdc)
 {
     static long last_dc = 0x20000;
+    int i;
     (void)hdc;
-    return (void *)++last_dc;
+    for (i = 0; i < MAX_DCS && live_dc[i]; i++) ;
+    if (i == MAX_DCS) return NULL;
+    return (void *)(live_dc[i] = ++last_dc);
+}
+
+int DeleteDC(void *hdc)
+{
+    int i;
+    for (i = 0; i < MAX_DCS; i++)
+        if (hdc && live_dc[i] == (long)hdc) { live_dc[i] = 0; return 1; }
+    return 0;
+}
+
+/* The objects that the program deletes (a font from Font.ToHfont, which under Mono is the font
+ * itself, and a DIB section) are not the stand-in's: nothing is freed. */
+int DeleteObject(void *object)
+{
+    return object != NULL;
 }
 
 #ifdef WINHOST_COMMAND

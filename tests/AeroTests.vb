@@ -42,6 +42,10 @@ Public Class AeroTests
         For Each Label In {Form.Label1, Form.Label2, Form.Label3, Form.Label4, Form.LinkLabel1, Added}
             Assert.False(Label.Visible, Label.Name)
         Next
+        For Paint = 1 To 11
+            Form.Refresh()
+        Next
+        Assert.NotEqual(IntPtr.Zero, AeroForm.AeroAPIs.CreateCompatibleDC(IntPtr.Zero))
     End Sub
 
     <Fact>
