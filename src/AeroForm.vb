@@ -162,9 +162,9 @@ Public Class AeroForm
     End Sub
     Private Sub WindowListener_MessageArrived(ByVal sender As Object, ByVal e As System.EventArgs) Handles WindowListener.MessageArrived
         Dim CurrentAeroEnabled As Boolean = AeroEnabled
-        ' Events fire only on a change of state. IsGlassEnabled starts False, so the first message
-        ' received while composition is on raises AeroEffectEnabled. Later messages in the same
-        ' state raise nothing.
+        ' Events fire only on a change of state. AeroForm_Load runs this once after start, so
+        ' composition on at start raises AeroEffectEnabled then. Later messages in the same state
+        ' raise nothing.
         If CurrentAeroEnabled = True AndAlso IsGlassEnabled = False Then
             RaiseEvent AeroEffectEnabled(Me, New EventArgs)
         ElseIf CurrentAeroEnabled = False AndAlso IsGlassEnabled = True Then
@@ -371,6 +371,9 @@ Public Class AeroForm
         If (My.Computer.Registry.CurrentUser.OpenSubKey("Software", True).OpenSubKey("Ultimate Taskbar Controller", True).GetValue("StartupOnTray", "1") = "0") Then
             CheckBox15.Checked = True
         End If
+        ' Once the window is shown, the composition state at start counts as the first change, so
+        ' with composition on AeroEffectEnabled runs and Run in Tray on Startup hides the window.
+        Me.BeginInvoke(New EventHandler(AddressOf WindowListener_MessageArrived))
 
     End Sub
 

@@ -83,6 +83,8 @@ Public Class MainWindowTests
         Winhost("composition on")
         Assert.True(Pump(Function() Not Form.Visible))
         Assert.True(Form.NotifyIcon1.Visible)
+        Dim Restarted = Started()
+        Assert.True(Pump(Function() Not Restarted.Visible))
         Box(Form, "CheckBox15").Checked = False
         Assert.Equal("1", Setting("StartupOnTray"))
     End Sub
