@@ -557,14 +557,13 @@ Public Class AeroForm
 
         If (CheckBox11.Checked = True) Then
             'add to context
-            On Error Resume Next
+            On Error GoTo NotAdded
             ' Adds a verb under HKEY_CLASSES_ROOT\DesktopBackground\Shell, which the desktop
             ' right-click menu lists. The icon and the command's default value both hold the
             ' running executable's path, so moving the executable leaves the entry pointing at the
-            ' old location. Writing under ClassesRoot may need administrator rights (see Label4),
-            ' and a failure is skipped.
+            ' old location. Writing under ClassesRoot may need administrator rights (see Label4);
+            ' a failure unticks the box, which removes what was written and saves "1".
             My.Computer.Registry.ClassesRoot.OpenSubKey("DesktopBackground", True).OpenSubKey("Shell", True).CreateSubKey("Ultimate Taskbar Controller").SetValue("Icon", Application.ExecutablePath, RegistryValueKind.String)
-            On Error Resume Next
             My.Computer.Registry.ClassesRoot.OpenSubKey("DesktopBackground", True).OpenSubKey("Shell", True).CreateSubKey("Ultimate Taskbar Controller").CreateSubKey("command").SetValue("", Application.ExecutablePath, RegistryValueKind.String)
             On Error Resume Next
             My.Computer.Registry.CurrentUser.OpenSubKey("Software", True).OpenSubKey("Ultimate Taskbar Controller", True).SetValue("context", "0")
@@ -576,6 +575,9 @@ Public Class AeroForm
             On Error Resume Next
             My.Computer.Registry.CurrentUser.OpenSubKey("Software", True).OpenSubKey("Ultimate Taskbar Controller", True).SetValue("context", "1")
         End If
+        Exit Sub
+NotAdded:
+        CheckBox11.Checked = False
     End Sub
 
     Private Sub CheckBox12_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox12.CheckedChanged
