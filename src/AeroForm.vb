@@ -1027,7 +1027,7 @@ NotAdded:
             Public iStateId As Integer
             Public fApplyOverlay As Boolean
             Public iGlowSize As Integer
-            Public pfnDrawTextCallback As Integer
+            Public pfnDrawTextCallback As IntPtr
             Public lParam As IntPtr
         End Structure
 #End Region
