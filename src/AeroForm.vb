@@ -37,13 +37,13 @@ Public Class AeroForm
             _AutoAeroChange = value
         End Set
     End Property
-    Private Sub FrmHyperGrahic_AeroEffectDisabled(ByVal sender As Object, ByVal e As EventArgs) Handles Me.AeroEffectDisabled
+    Private Sub AeroForm_AeroEffectDisabled(ByVal sender As Object, ByVal e As EventArgs) Handles Me.AeroEffectDisabled
         If Me.DesignMode Then Exit Sub
         If AutoAeroChange Then
             Me.BackgroundImage = RealBackGroundImage
         End If
     End Sub
-    Private Sub FrmHyperGrahic_AeroEffectEnabled(ByVal sender As Object, ByVal e As EventArgs) Handles Me.AeroEffectEnabled
+    Private Sub AeroForm_AeroEffectEnabled(ByVal sender As Object, ByVal e As EventArgs) Handles Me.AeroEffectEnabled
         ' This test comes before the DesignMode test. While Run in Tray on Startup is set, the
         ' window is hidden and the tray icon shown every time this event is raised.
         If CheckBox15.Checked = True Then
@@ -128,15 +128,15 @@ Public Class AeroForm
         Get
             ' Glass counts as enabled only when ColorizationOpaqueBlend is 0. A missing value
             ' falls back to "00000001", which compares as 1, so it reads as not enabled.
-            Dim AA = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationOpaqueBlend", "00000001")
-            If AA = 0 Then Return True Else Return False
+            Dim OpaqueBlend = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationOpaqueBlend", "00000001")
+            If OpaqueBlend = 0 Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
-            Dim AA As String
+            Dim OpaqueBlend As String
             ' This is the inverse of the getter: True stores 0 and False stores 1, both as a
             ' DWORD.
-            If value = True Then AA = "00000000" Else AA = "00000001"
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationOpaqueBlend", AA, RegistryValueKind.DWord)
+            If value = True Then OpaqueBlend = "00000000" Else OpaqueBlend = "00000001"
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationOpaqueBlend", OpaqueBlend, RegistryValueKind.DWord)
         End Set
     End Property
 
@@ -153,12 +153,12 @@ Public Class AeroForm
     ''' </summary>
     Private Sub WindowListener_ColorChanged() Handles WindowListener.ColorChanged
         Dim ColorBack = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationColor", "00000000")
-        Dim AA As Integer = Convert.ToInt32(CStr(CLng(ColorBack.ToString)), 10)
-        Dim BackColor As Color = Color.FromArgb(AA)
-        Dim AG = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationOpaqueBlend", "00000001")
+        Dim ColorValue As Integer = Convert.ToInt32(CStr(CLng(ColorBack.ToString)), 10)
+        Dim NewColor As Color = Color.FromArgb(ColorValue)
+        Dim OpaqueBlend = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationOpaqueBlend", "00000001")
         Dim GlassEnabled As Boolean
-        If AG = 0 Then GlassEnabled = True Else GlassEnabled = False
-        RaiseEvent AeroColorOrGlassChanged(Me, BackColor, GlassEnabled)
+        If OpaqueBlend = 0 Then GlassEnabled = True Else GlassEnabled = False
+        RaiseEvent AeroColorOrGlassChanged(Me, NewColor, GlassEnabled)
     End Sub
     Private Sub WindowListener_MessageArrived(ByVal sender As Object, ByVal e As System.EventArgs) Handles WindowListener.MessageArrived
         Dim CurrentAeroEnabled As Boolean = AeroEnabled
@@ -193,18 +193,18 @@ Public Class AeroForm
     Public Sub ExceptFromAero(ByVal Control As Control, Optional ByVal InValue As Integer = 3)
         If AeroEnabled = False Then Exit Sub
         Me.BackgroundImage = Nothing
-        Dim ControlRect As Rectangle = Me.RectangleToScreen(Me.ClientRectangle)
-        Dim ClientRect = Control.RectangleToScreen(Control.ClientRectangle)
+        Dim FormRect As Rectangle = Me.RectangleToScreen(Me.ClientRectangle)
+        Dim ControlRect = Control.RectangleToScreen(Control.ClientRectangle)
         Dim Hwnd As IntPtr
         Dim Mg As New AeroAPIs.MARGINS
         ' Each margin runs from the form's client edge to the control's edge plus InValue, so the
         ' glass reaches InValue pixels into the control. Example: the form client spans screen x
         ' 100 to 653, the control 112 to 300, and InValue is 3. Then Left = 112 - 100 + 3 = 15 and
         ' Right = 653 - 300 + 3 = 356.
-        Mg.Left = ClientRect.Left - ControlRect.Left + InValue
-        Mg.Right = ControlRect.Right - ClientRect.Right + InValue
-        Mg.Top = ClientRect.Top - ControlRect.Top + InValue
-        Mg.Bottom = ControlRect.Bottom - ClientRect.Bottom + InValue
+        Mg.Left = ControlRect.Left - FormRect.Left + InValue
+        Mg.Right = FormRect.Right - ControlRect.Right + InValue
+        Mg.Top = ControlRect.Top - FormRect.Top + InValue
+        Mg.Bottom = FormRect.Bottom - ControlRect.Bottom + InValue
         Hwnd = Me.Handle
         Dim A As Integer = AeroAPIs.DwmExtendFrameIntoClientArea(Hwnd, Mg)
         Me.BackColor = Color.Black
@@ -812,14 +812,14 @@ NotAdded:
         End Sub
         Public Event MessageArrived(ByVal sender As Object, ByVal e As System.EventArgs)
         Public Event ColorChanged()
-        Private Const WM_SYSCOLORCHANGE = &H31E '798.
+        Private Const WM_DWMCOMPOSITIONCHANGED = &H31E '798.
         Private Const WM_DWMNCRENDERINGCHANGED = &H31F '799.
         Private Const WM_DWMCOLORIZATIONCOLORCHANGED = &H320 '800.
         ''' <summary>
         ''' Messages are only observed here. The base WndProc always runs afterwards.
         ''' </summary>
         Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-            If m.Msg = WM_SYSCOLORCHANGE Or m.Msg = WM_DWMNCRENDERINGCHANGED Then
+            If m.Msg = WM_DWMCOMPOSITIONCHANGED Or m.Msg = WM_DWMNCRENDERINGCHANGED Then
                 RaiseEvent MessageArrived(Me, New EventArgs)
             End If
             If m.Msg = WM_DWMCOLORIZATIONCOLORCHANGED Then
