@@ -49,8 +49,7 @@ Public Class AeroForm
         If CheckBox15.Checked = True Then
             Me.Visible = False
             NotifyIcon1.Visible = True
-            ' The "10000" timeout string converts to the Integer millisecond argument.
-            NotifyIcon1.ShowBalloonTip("10000", "Run in Tray on Startup is Enabled!", "Ultimate Taskbar Controller is here! You can disable Run in Tray on Startup by double-clicking icon.", ToolTipIcon.Info)
+            NotifyIcon1.ShowBalloonTip(10000, "Run in Tray on Startup is Enabled!", "Ultimate Taskbar Controller is here! You can disable Run in Tray on Startup by double-clicking icon.", ToolTipIcon.Info)
         End If
         If Me.DesignMode Then Exit Sub
         If AutoAeroChange Then
@@ -113,13 +112,11 @@ Public Class AeroForm
     <Category("Aero"), Description("Current Aero Color.")> _
     Public Shared ReadOnly Property CurrentAeroColor() As System.Drawing.Color
         Get
-            ' ColorizationColor is read as a signed DWORD and passed through text back to Int32.
-            ' When the value is missing, the default "00000000" gives 0, which is fully
-            ' transparent black. Example: a stored value of -1 gives Color.FromArgb(-1), opaque
-            ' white with A, R, G and B all 255.
+            ' ColorizationColor is read as a signed DWORD. When the value is missing, the default
+            ' "00000000" gives 0, which is fully transparent black. Example: a stored value of -1
+            ' gives Color.FromArgb(-1), opaque white with A, R, G and B all 255.
             Dim ColorBack = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationColor", "00000000")
-            Dim AA As Integer = Convert.ToInt32(CStr(CLng(ColorBack.ToString)), 10)
-            Return Color.FromArgb(AA)
+            Return Color.FromArgb(CInt(ColorBack))
         End Get
     End Property
 
@@ -153,8 +150,7 @@ Public Class AeroForm
     ''' </summary>
     Private Sub WindowListener_ColorChanged() Handles WindowListener.ColorChanged
         Dim ColorBack = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationColor", "00000000")
-        Dim ColorValue As Integer = Convert.ToInt32(CStr(CLng(ColorBack.ToString)), 10)
-        Dim NewColor As Color = Color.FromArgb(ColorValue)
+        Dim NewColor As Color = Color.FromArgb(CInt(ColorBack))
         Dim OpaqueBlend = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationOpaqueBlend", "00000001")
         Dim GlassEnabled As Boolean
         If OpaqueBlend = 0 Then GlassEnabled = True Else GlassEnabled = False
@@ -177,15 +173,13 @@ Public Class AeroForm
         ' Does nothing while composition is off, so the background image stays.
         If AeroEnabled = False Then Exit Sub
         Me.BackgroundImage = Nothing
-        Dim Hwnd As IntPtr
         Dim Mg As New AeroAPIs.MARGINS
         ' Margins of -1 extend the frame over the whole client area.
         Mg.Left = -1
         Mg.Right = -1
         Mg.Top = -1
         Mg.Bottom = -1
-        Hwnd = Me.Handle
-        Dim A As Integer = AeroAPIs.DwmExtendFrameIntoClientArea(Hwnd, Mg)
+        AeroAPIs.DwmExtendFrameIntoClientArea(Me.Handle, Mg)
         ' With the frame extended, black client pixels show as glass, so the back colour must be
         ' black for the effect to appear.
         Me.BackColor = Color.Black
@@ -195,7 +189,6 @@ Public Class AeroForm
         Me.BackgroundImage = Nothing
         Dim FormRect As Rectangle = Me.RectangleToScreen(Me.ClientRectangle)
         Dim ControlRect = Control.RectangleToScreen(Control.ClientRectangle)
-        Dim Hwnd As IntPtr
         Dim Mg As New AeroAPIs.MARGINS
         ' Each margin runs from the form's client edge to the control's edge plus InValue, so the
         ' glass reaches InValue pixels into the control. Example: the form client spans screen x
@@ -205,8 +198,7 @@ Public Class AeroForm
         Mg.Right = FormRect.Right - ControlRect.Right + InValue
         Mg.Top = ControlRect.Top - FormRect.Top + InValue
         Mg.Bottom = FormRect.Bottom - ControlRect.Bottom + InValue
-        Hwnd = Me.Handle
-        Dim A As Integer = AeroAPIs.DwmExtendFrameIntoClientArea(Hwnd, Mg)
+        AeroAPIs.DwmExtendFrameIntoClientArea(Me.Handle, Mg)
         Me.BackColor = Color.Black
     End Sub
     Public Sub DrawTextGlow(ByVal Graphics As System.Drawing.Graphics, ByVal text As String, ByVal fnt As System.Drawing.Font, ByVal bounds As System.Drawing.Rectangle, ByVal Clr As Color, ByVal flags As System.Windows.Forms.TextFormatFlags)
